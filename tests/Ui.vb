@@ -1,0 +1,59 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Opens the window as the program does, reads its cells and clues, and answers its modal boxes.
+Module Ui
+
+    Function Open() As frmNumPla1
+        Dim f As New frmNumPla1()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ' A private field of the form, such as txt, Ylbl, Tlbl or CPtn.
+    Function Field(ByVal f As frmNumPla1, ByVal name As String) As Object
+        Return GetType(frmNumPla1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ' An array of the module PTN, such as Num, PtnY or PtnT.
+    Function Ptn(ByVal name As String) As Integer(,)
+        Return GetType(frmNumPla1).Assembly.GetType("ナンプレ１.PTN").GetField(name).GetValue(Nothing)
+    End Function
+
+    ' The clues shown on the form are those of pattern CPtn, blank where the clue is 0.
+    Sub AssertClues(ByVal f As frmNumPla1)
+        Dim c As Integer = Field(f, "CPtn")
+        Dim Ylbl() As Label = Field(f, "Ylbl"), Tlbl() As Label = Field(f, "Tlbl")
+        For n = 0 To 19
+            Assert.Equal(If(Ptn("PtnY")(c, n) = 0, "", Ptn("PtnY")(c, n).ToString), Ylbl(n).Text)
+            Assert.Equal(If(Ptn("PtnT")(c, n) = 0, "", Ptn("PtnT")(c, n).ToString), Tlbl(n).Text)
+        Next
+    End Sub
+
+    ' Runs action and returns the text of each message box that it shows. Each box is closed, after
+    ' seen (if given) has looked at the form behind it.
+    Function Messages(ByVal action As Action, Optional ByVal seen As Action = Nothing) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                   Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                   If text IsNot Nothing AndAlso box.Visible Then
+                                       texts.Add(text.GetValue(box))
+                                       If seen IsNot Nothing Then seen()
+                                       box.Close()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+End Module
