@@ -32,6 +32,23 @@ Module Ui
         Next
     End Sub
 
+    ' Clicks each cell, row by row, as many times as its digit in rows, such as "53142 15234 ...".
+    Sub Enter(ByVal f As frmNumPla1, ByVal rows As String)
+        Dim txt() As TextBox = Field(f, "txt")
+        Dim digits = rows.Replace(" ", "")
+        For i = 0 To 24
+            For n = 1 To Val(digits(i))
+                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(txt(i), {EventArgs.Empty})
+            Next
+        Next
+    End Sub
+
+    ' The item of the ゲーム menu whose text starts with text.
+    Function Menu(ByVal f As frmNumPla1, ByVal text As String) As ToolStripMenuItem
+        Dim game As ToolStripMenuItem = f.MainMenuStrip.Items(0)
+        Return game.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text.StartsWith(text))
+    End Function
+
     ' Runs action and returns the text of each message box that it shows. Each box is closed, after
     ' seen (if given) has looked at the form behind it.
     Function Messages(ByVal action As Action, Optional ByVal seen As Action = Nothing) As List(Of String)
