@@ -12,9 +12,13 @@ Module Ui
         Return f
     End Function
 
-    ' A private field of the form, such as txt, Ylbl, Tlbl or CPtn.
-    Function Field(ByVal f As frmNumPla1, ByVal name As String) As Object
-        Return GetType(frmNumPla1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    ' A private field of owner or of its base classes, such as the form's txt, Ylbl, Tlbl or CPtn.
+    Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Dim t = owner.GetType()
+        Do Until t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
     End Function
 
     ' An array of the module PTN, such as Num, PtnY or PtnT.
@@ -49,9 +53,16 @@ Module Ui
         Return game.DropDownItems.OfType(Of ToolStripMenuItem)().Single(Function(item) item.Text.StartsWith(text))
     End Function
 
+    ' Presses keys as a shortcut of the form.
+    Sub Press(ByVal f As frmNumPla1, ByVal keys As Keys)
+        GetType(Form).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Message.Create(f.Handle, 0, IntPtr.Zero, IntPtr.Zero), keys})
+    End Sub
+
     ' Runs action and returns the text of each message box that it shows. Each box is closed, after
-    ' seen (if given) has looked at the form behind it.
-    Function Messages(ByVal action As Action, Optional ByVal seen As Action = Nothing) As List(Of String)
+    ' seen (if given) has looked at the form behind it. A file dialog of f that opens is given path
+    ' and its Save or Open button, or its Cancel button when path is Nothing.
+    Function Messages(ByVal action As Action, Optional ByVal seen As Action = Nothing,
+                      Optional ByVal f As frmNumPla1 = Nothing, Optional ByVal path As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -61,6 +72,13 @@ Module Ui
                                        texts.Add(text.GetValue(box))
                                        If seen IsNot Nothing Then seen()
                                        box.Close()
+                                   End If
+                               Next
+                               If f Is Nothing Then Return
+                               For Each dialog In {Field(f, "_SFD"), Field(f, "_OFD")}
+                                   If Field(dialog, "form") IsNot Nothing AndAlso Field(dialog, "form").Visible Then
+                                       Field(dialog, "fileNameComboBox").Text = path
+                                       Field(dialog, If(path Is Nothing, "cancelButton", "openSaveButton")).PerformClick()
                                    End If
                                Next
                            End Sub
