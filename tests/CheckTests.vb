@@ -1,7 +1,7 @@
 Public Class CheckTests
 
     ' The one answer of each pattern, CPtn 0 to 4, row by row.
-    Public Shared ReadOnly Answers() As String = {
+    Private Shared ReadOnly Answers() As String = {
         "43512 15423 32145 21354 54231",
         "53142 15234 24351 31425 42513",
         "45123 52314 13452 31245 24531",
