@@ -96,7 +96,7 @@ Public Class GameTests
         ' Lets the windows of the forms that earlier tests closed leave the display.
         Application.DoEvents()
         Using program = Process.Start(New ProcessStartInfo("mono", "part.exe") With {.UseShellExecute = False})
-            Process.Start("xdotool", "search --sync --onlyvisible --name ^.+$ mousemove --window %1 30 12 click 1 sleep 1 key x").WaitForExit()
+            Process.Start("xdotool", "search --sync --onlyvisible --maxdepth 1 --name ^.+$ mousemove --window %1 30 12 click 1 sleep 1 key x").WaitForExit()
             Dim ended = program.WaitForExit(20000)
             If Not ended Then program.Kill()
             Assert.True(ended)
