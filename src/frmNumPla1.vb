@@ -515,6 +515,8 @@ Public Class frmNumPla1
         Dim strAryYoko() As String
         Dim tpos As Integer
         Dim sg As System.Exception
+        Dim oldPtn As Integer = CPtn
+        Dim oldNum(,) As Integer = PTN.Num
 
         With OFD
             .FileName = ""
@@ -526,8 +528,8 @@ Public Class frmNumPla1
                     Call MsgBox("ファイルの内容が正しくありません。", MsgBoxStyle.OkOnly, "ナンプレ１")
                 Else
                     ' Element 0 is the pattern and elements 1 to 5 are the rows. A missing row or
-                    ' cell, or a value that is not a number, throws and ends up in the Catch
-                    ' below.
+                    ' cell, a value that is not a number, or a pattern number out of range throws
+                    ' and ends up in the Catch below, which puts back the game on the board.
                     strAryTate = Split(Buf, vbTab)
                     Try
                         CPtn = Integer.Parse(strAryTate(0))
@@ -556,6 +558,8 @@ Public Class frmNumPla1
                         Call InsertPattern()
 
                     Catch sg
+                        CPtn = oldPtn
+                        PTN.Num = oldNum
                         MsgBox("ファイルの内容が正しくありません。", MsgBoxStyle.OkOnly, "ナンプレ１")
                     End Try
 
