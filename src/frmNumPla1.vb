@@ -142,7 +142,6 @@ Public Class frmNumPla1
         Dim ty As Integer
         Dim num As Integer
         Dim yoko As Integer
-        Dim tate As Integer
 
         '<<苗床の表示、テキストボックスに代入>>
         For ty = 0 To 4
@@ -247,10 +246,7 @@ Public Class frmNumPla1
         Dim i As Integer
         Dim j As Integer
         Dim num As Integer
-        Dim dup As Integer
         Dim sum As Integer
-
-        Dim trueFlag As Boolean = True
 
         '縦の横並びの検証
         For j = 0 To 4
@@ -464,7 +460,6 @@ Public Class frmNumPla1
         Dim tate As Integer
         Dim yoko As Integer
         Dim rslt As DialogResult
-        Dim fname As String
         Dim fpathname As String
 
         With SFD
@@ -478,8 +473,6 @@ Public Class frmNumPla1
                 Exit Sub
             End If
             fpathname = .FileName
-
-            fname = New System.IO.DirectoryInfo(.FileName).Name
         End With
 
         ' File format: the pattern number and a tab, then five rows of five comma-separated cell
