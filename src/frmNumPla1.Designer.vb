@@ -23,10 +23,10 @@ Partial Class frmNumPla1
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmNumPla1))
+        Me.ゲームGToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.新規ゲームNToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.新規ゲームNToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator
-        Me.げーむのやり直しRToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ゲームのやり直しRToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ゲームの保存SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.保存したゲームを開くOToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripSeparator
@@ -48,30 +48,30 @@ Partial Class frmNumPla1
         CType(Me.Pic4, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
+        'ゲームGToolStripMenuItem
+        '
+        Me.ゲームGToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.新規ゲームNToolStripMenuItem, Me.ToolStripMenuItem1, Me.ゲームのやり直しRToolStripMenuItem, Me.ゲームの保存SToolStripMenuItem, Me.保存したゲームを開くOToolStripMenuItem, Me.ToolStripMenuItem2, Me.終了XToolStripMenuItem})
+        Me.ゲームGToolStripMenuItem.Name = "ゲームGToolStripMenuItem"
+        Me.ゲームGToolStripMenuItem.Size = New System.Drawing.Size(75, 22)
+        Me.ゲームGToolStripMenuItem.Text = "ゲーム(&G)"
+        '
         '新規ゲームNToolStripMenuItem
         '
-        Me.新規ゲームNToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.新規ゲームNToolStripMenuItem1, Me.ToolStripMenuItem1, Me.げーむのやり直しRToolStripMenuItem, Me.ゲームの保存SToolStripMenuItem, Me.保存したゲームを開くOToolStripMenuItem, Me.ToolStripMenuItem2, Me.終了XToolStripMenuItem})
         Me.新規ゲームNToolStripMenuItem.Name = "新規ゲームNToolStripMenuItem"
-        Me.新規ゲームNToolStripMenuItem.Size = New System.Drawing.Size(75, 22)
-        Me.新規ゲームNToolStripMenuItem.Text = "ゲーム(&G)"
-        '
-        '新規ゲームNToolStripMenuItem1
-        '
-        Me.新規ゲームNToolStripMenuItem1.Name = "新規ゲームNToolStripMenuItem1"
-        Me.新規ゲームNToolStripMenuItem1.ShortcutKeys = System.Windows.Forms.Keys.F2
-        Me.新規ゲームNToolStripMenuItem1.Size = New System.Drawing.Size(263, 22)
-        Me.新規ゲームNToolStripMenuItem1.Text = "新規ゲーム(&N)"
+        Me.新規ゲームNToolStripMenuItem.ShortcutKeys = System.Windows.Forms.Keys.F2
+        Me.新規ゲームNToolStripMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.新規ゲームNToolStripMenuItem.Text = "新規ゲーム(&N)"
         '
         'ToolStripMenuItem1
         '
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
         Me.ToolStripMenuItem1.Size = New System.Drawing.Size(260, 6)
         '
-        'げーむのやり直しRToolStripMenuItem
+        'ゲームのやり直しRToolStripMenuItem
         '
-        Me.げーむのやり直しRToolStripMenuItem.Name = "げーむのやり直しRToolStripMenuItem"
-        Me.げーむのやり直しRToolStripMenuItem.Size = New System.Drawing.Size(263, 22)
-        Me.げーむのやり直しRToolStripMenuItem.Text = "ゲームのやり直し(&R)"
+        Me.ゲームのやり直しRToolStripMenuItem.Name = "ゲームのやり直しRToolStripMenuItem"
+        Me.ゲームのやり直しRToolStripMenuItem.Size = New System.Drawing.Size(263, 22)
+        Me.ゲームのやり直しRToolStripMenuItem.Text = "ゲームのやり直し(&R)"
         '
         'ゲームの保存SToolStripMenuItem
         '
@@ -100,7 +100,7 @@ Partial Class frmNumPla1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.新規ゲームNToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ゲームGToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(319, 26)
@@ -208,10 +208,10 @@ Partial Class frmNumPla1
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents ゲームGToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 新規ゲームNToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents 新規ゲームNToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents げーむのやり直しRToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ゲームのやり直しRToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ゲームの保存SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 保存したゲームを開くOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator

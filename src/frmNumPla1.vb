@@ -223,14 +223,14 @@ Public Class frmNumPla1
         End
     End Sub
 
-    Private Sub 新規ゲームNToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 新規ゲームNToolStripMenuItem1.Click
+    Private Sub 新規ゲームNToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 新規ゲームNToolStripMenuItem.Click
         Call ChoosePattern()
         Call ArrayInit()
         Call InsertPattern()
         Call TxtClear()
     End Sub
 
-    Private Sub げーむのやり直しRToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles げーむのやり直しRToolStripMenuItem.Click
+    Private Sub ゲームのやり直しRToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ゲームのやり直しRToolStripMenuItem.Click
         ' Keeps the current pattern and only clears the entries. The new game item picks a fresh
         ' pattern first.
         Call ArrayInit()
