@@ -369,7 +369,7 @@ Public Class frmNumPla1
 
         ' Runs on the UI thread: 25 steps of 200 ms, about five seconds, with DoEvents keeping the
         ' window drawn.
-        Call TimerThread()
+        Call DanceIcons()
 
         Pic1.Top = 50
         ' Lines up the five 32-pixel icons centred. With Width 335, (335 - 160) \ 2 = 87, so the
@@ -421,7 +421,7 @@ Public Class frmNumPla1
         player.Dispose()
     End Sub
 
-    Private Sub TimerThread()
+    Private Sub DanceIcons()
 
         Dim i As Integer
 
